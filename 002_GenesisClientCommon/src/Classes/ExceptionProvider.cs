@@ -27,7 +27,7 @@ namespace Genesis.Client.Common.Classes
                 XmlNode root = doc.DocumentElement;
                 root.InnerXml = this.processExceptionXml(Exception);
                 XmlNode clientInformationNode = doc.CreateElement("ClientInformation");
-                clientInformationNode.InnerXml = "<localaddress>{0}</localaddress><username>{1}</username>";
+                clientInformationNode.InnerXml = String.Format("<localaddress>{0}</localaddress><username>{1}</username>", System.Net.Dns.GetHostEntry(System.Net.Dns.GetHostName()).AddressList[0], Environment.UserName);
                 root.AppendChild(clientInformationNode);
                 (base.WebService as Genesis.Client.Common.WebService.Exception.Exception).LogException(root);
             }

@@ -1,0 +1,7 @@
+namespace Genesis.Common.Enumerators
+{
+    public enum ExecutionStatus
+    {
+        Idle
+    }
+}
