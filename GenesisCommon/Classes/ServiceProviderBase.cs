@@ -11,8 +11,18 @@ namespace Genesis.Common.Classes
     /// </summary>
     public class ServiceProviderBase
     {
+        static readonly string serverAddress;
         static Guid activeSessionGuid = Guid.Empty;
         protected SoapHttpClientProtocol webService;
+
+        /// <summary>
+        /// Reads the config file once, before any proxy is made: under Mono, a proxy's first use of
+        /// the web configuration hides the settings of an AppDomain's own config file.
+        /// </summary>
+        static ServiceProviderBase()
+        {
+            serverAddress = ConfigurationManager.AppSettings["ServerAddress"];
+        }
 
         public SoapHttpClientProtocol WebService
         {
@@ -25,7 +35,7 @@ namespace Genesis.Common.Classes
         /// </summary>
         public string ServerAddress
         {
-            get { return ConfigurationManager.AppSettings["ServerAddress"]; }
+            get { return serverAddress; }
         }
 
         /// <summary>

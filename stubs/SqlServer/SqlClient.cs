@@ -116,8 +116,8 @@ namespace System.Data.SqlClient
 
         /// <summary>
         /// Reads the whole result. SQLite leaves an expression's column untyped, where SQL Server
-        /// types it: whole numbers (COUNT) come back as Int32, GUID text (a UNIQUEIDENTIFIER cast or
-        /// parameter) as Guid.
+        /// types it: it takes its values' type, but whole numbers (COUNT) come back as Int32 and GUID
+        /// text (a UNIQUEIDENTIFIER cast or parameter) as Guid.
         /// </summary>
         internal DataTable ExecuteTable()
         {
@@ -137,14 +137,15 @@ namespace System.Data.SqlClient
                     Type type = reader.GetFieldType(i);
                     int column = i;
                     Guid guid;
-                    if (string.IsNullOrEmpty(reader.GetDataTypeName(i)) && rows.Count > 0)
+                    if (string.IsNullOrEmpty(reader.GetDataTypeName(i)) && rows.Count > 0 && rows.TrueForAll(row => row[column].GetType() == rows[0][column].GetType()))
                     {
-                        if (rows.TrueForAll(row => row[column] is long))
+                        type = rows[0][column].GetType();
+                        if (type == typeof(long))
                         {
                             type = typeof(int);
                             rows.ForEach(row => row[column] = checked((int)(long)row[column]));
                         }
-                        else if (rows.TrueForAll(row => row[column] is string && Guid.TryParseExact((string)row[column], "D", out guid)))
+                        else if (type == typeof(string) && rows.TrueForAll(row => Guid.TryParseExact((string)row[column], "D", out guid)))
                         {
                             type = typeof(Guid);
                             rows.ForEach(row => row[column] = new Guid((string)row[column]));
