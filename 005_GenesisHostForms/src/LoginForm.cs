@@ -10,7 +10,7 @@ using FileNotFoundException=System.IO.FileNotFoundException;
 
 namespace Genesis.Host.Forms
 	{
-	public class LoginForm : Office2007Form, IDataContainer
+	public class LoginForm : Office2007Form, IDataContainer, Genesis.Client.Host.Interfaces.ILogin
 	{
 		#region Members
         protected System.Data.DataSet globalDataSet;
@@ -350,6 +350,16 @@ namespace Genesis.Host.Forms
 		#endregion Constructors
 
         #region Methods
+
+        /// <summary>
+        /// Shows the login dialog; the user is signed in when it ends with OK.
+        /// </summary>
+        public bool AuthenticateUser(System.Data.DataSet GlobalDataSet)
+        {
+            globalDataSet = GlobalDataSet;
+            FadeIn();
+            return this.DialogResult == DialogResult.OK;
+        }
 
         public void FadeIn()
         {

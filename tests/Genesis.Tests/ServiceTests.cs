@@ -106,9 +106,10 @@ namespace Genesis.Tests
         {
             ModuleProvider provider = new ModuleProvider();
             Guid guid = Guid.NewGuid();
-            Assert.Equal(4, provider.FileInsert(guid, ServerFixture.Management, "Genesis.Accounts.dll", "Ledgers", "", "", 7, 1, 2, 3, 4, 3));
-            Assert.False(provider.FileUpdate(guid, 3, ServerFixture.Management, "Genesis.Accounts.dll", "", "", "", 7, 1, 2, 3, 4, 3));
-            Assert.True(provider.FileUpdate(guid, 4, ServerFixture.Management, "Genesis.Accounts.dll", "Books", "bin", "http://files.test/", 7, 5, 6, 7, 8, 3));
+            Guid reporting = new Guid("21000000-0000-0000-0000-000000000002");
+            Assert.Equal(4, provider.FileInsert(guid, reporting, "Genesis.Accounts.dll", "Ledgers", "", "", 7, 1, 2, 3, 4, 3));
+            Assert.False(provider.FileUpdate(guid, 3, reporting, "Genesis.Accounts.dll", "", "", "", 7, 1, 2, 3, 4, 3));
+            Assert.True(provider.FileUpdate(guid, 4, reporting, "Genesis.Accounts.dll", "Books", "bin", "http://files.test/", 7, 5, 6, 7, 8, 3));
             DataRow row = single(provider.FileGetByFileGuid(guid));
             Assert.Equal(new object[] { "Books", "bin", 5, 8 }, new[] { row["FileDescription"], row["FilePath"], row["FileVersionMajor"], row["FileVersionRevision"] });
             Assert.Equal(guid, single(provider.FileGetByFileTypeId(7))["FileGuid"]);
@@ -157,8 +158,8 @@ namespace Genesis.Tests
         {
             ModuleProvider provider = new ModuleProvider();
             Guid guid = Guid.NewGuid();
-            Guid bar = new Guid("25000000-0000-0000-0000-000000000003");
-            Guid parent = new Guid("26000000-0000-0000-0000-000000000008");
+            Guid bar = new Guid("25000000-0000-0000-0000-000000000004");
+            Guid parent = new Guid("26000000-0000-0000-0000-000000000011");
             Assert.Equal(13, provider.BarItemInsert(guid, bar, parent, new Guid("23000000-0000-0000-0000-000000000005"), "Files", "files.png", 16, 1, 8));
             Assert.True(provider.BarItemUpdate(13, guid, bar, parent, new Guid("23000000-0000-0000-0000-000000000006"), "Commands", "commands.png", 32, 2, 9));
             DataRow row = single(provider.BarItemGetByBarItemGuid(guid));
