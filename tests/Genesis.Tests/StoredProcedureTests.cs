@@ -16,13 +16,18 @@ namespace Genesis.Tests
     /// <summary>
     /// The procedures of 001 on the SQL Server stand-in, each test on a new copy of the seeded database.
     /// </summary>
-    public class StoredProcedureTests
+    public class StoredProcedureTests : IDisposable
     {
         internal static readonly SqlGuid Management = new SqlGuid("21000000-0000-0000-0000-000000000001");
 
         public StoredProcedureTests()
         {
             SqlContext.Database = Path.Combine(Path.GetTempPath(), Guid.NewGuid() + ".db");
+        }
+
+        public void Dispose()
+        {
+            File.Delete(SqlContext.Database);
         }
 
         internal static DataTable call(Action procedure)

@@ -1,0 +1,35 @@
+namespace Genesis.Installer.Extensions.Forms.Controls
+{
+    public class Rollback : Base
+    {
+        public Rollback()
+        {
+            InitializeComponent();
+        }
+
+        #region Windows Form Designer generated code
+        private void InitializeComponent()
+        {
+            this.messageLabel = new System.Windows.Forms.Label();
+            this.SuspendLayout();
+            // 
+            // messageLabel
+            // 
+            this.messageLabel.Dock = System.Windows.Forms.DockStyle.Fill;
+            this.messageLabel.Name = "messageLabel";
+            this.messageLabel.TabIndex = 0;
+            this.messageLabel.Text = "The Genesis Smart Client Framework installation was rolled back.";
+            // 
+            // Rollback
+            // 
+            this.Controls.Add(this.messageLabel);
+            this.Name = "Rollback";
+            this.Size = new System.Drawing.Size(396, 150);
+            this.ResumeLayout(false);
+
+        }
+        #endregion
+
+        private System.Windows.Forms.Label messageLabel;
+    }
+}
