@@ -3,6 +3,7 @@ using System.Collections.Generic;
 using System.Data;
 using System.Windows.Forms;
 using Genesis.Client.Common.Classes;
+using Genesis.Client.Common.Forms;
 using Genesis.Client.Host.Commands.Common;
 using Genesis.Common.Classes;
 using Genesis.Common.Interfaces;
@@ -10,6 +11,7 @@ using Genesis.Common.Tools;
 using Genesis.Management.Commands.Module;
 using Genesis.Management.Commands.Security;
 using Xunit;
+using Timer = System.Windows.Forms.Timer;
 using WebBrowser = Genesis.Client.Common.Forms.WebBrowser;
 
 namespace Genesis.Tests
@@ -109,6 +111,32 @@ namespace Genesis.Tests
             dialog.PageProperties.Add(new PageProperty("Url", "second"));
             Assert.Equal("first", dialog.Get("Url").Value);
             Assert.Null(dialog.Get("URL"));
+        }
+
+        [Fact]
+        public void HandleExceptionShowsWhyTheExceptionServerWasNotReached()
+        {
+            // No test of this class starts the web services stand-in, so logging fails.
+            Exception original = new InvalidOperationException("broken");
+            Exception shown = null;
+            Timer closer = new Timer { Interval = 50 };
+            closer.Tick += delegate
+            {
+                foreach (Form form in Application.OpenForms)
+                {
+                    if (form is ExceptionForm && form.Visible)
+                    {
+                        shown = ((ExceptionForm)form).Exception;
+                        form.Close();
+                        break;
+                    }
+                }
+            };
+            closer.Start();
+            ExceptionHandler.HandleException(original);
+            closer.Stop();
+            Assert.Equal("Unable to connect to exception server", shown.Message);
+            Assert.Same(original, shown.InnerException);
         }
     }
 }
