@@ -32,12 +32,16 @@ namespace Genesis.Stubs.WebServices
 
         /// <summary>
         /// Reads the address (appSettings "ServerAddress") and the database (connection string
-        /// "GenesisConnectionString") from the program's config file.
+        /// "GenesisConnectionString") from the program's config file. The file is opened itself:
+        /// under Mono, once a proxy is made in the process, ConfigurationManager reads an
+        /// AppDomain's own config file as empty, and the tests run this server beside the proxies.
         /// </summary>
         public Server()
         {
-            Address = ConfigurationManager.AppSettings["ServerAddress"] ?? "http://localhost:1480/Genesis.WebService/";
-            services = new Services();
+            Configuration configuration = ConfigurationManager.OpenMappedExeConfiguration(new ExeConfigurationFileMap { ExeConfigFilename = AppDomain.CurrentDomain.SetupInformation.ConfigurationFile }, ConfigurationUserLevel.None);
+            KeyValueConfigurationElement address = configuration.AppSettings.Settings["ServerAddress"];
+            Address = address != null ? address.Value : "http://localhost:1480/Genesis.WebService/";
+            services = new Services(configuration.ConnectionStrings.ConnectionStrings);
             listener.Prefixes.Add(Address);
         }
 

@@ -27,13 +27,12 @@ namespace Genesis.Stubs.WebServices
         readonly string exceptionLog;
 
         /// <summary>
-        /// Takes its database from the connection string "GenesisConnectionString" of the config file,
-        /// and makes it from the SQL Server stand-in's script when its file is missing.
+        /// Takes its database from the connection string "GenesisConnectionString", and makes it
+        /// from the SQL Server stand-in's script when its file is missing.
         /// </summary>
-        public Services()
+        public Services(ConnectionStringSettingsCollection ConnectionStrings)
         {
-            // Read once, before any proxy in this process can hide the config file (see ServiceProviderBase).
-            foreach (ConnectionStringSettings settings in ConfigurationManager.ConnectionStrings)
+            foreach (ConnectionStringSettings settings in ConnectionStrings)
             {
                 connectionStrings[settings.Name] = settings.ConnectionString;
             }
