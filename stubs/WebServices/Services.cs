@@ -40,7 +40,10 @@ namespace Genesis.Stubs.WebServices
             database = new SqliteConnectionStringBuilder(connectionString).DataSource;
             exceptionLog = Path.Combine(Path.GetDirectoryName(Path.GetFullPath(database)), "Exception.log");
             SqlContext.Database = database;
-            new ContextConnection("context connection=true").Open();
+            using (ContextConnection connection = new ContextConnection("context connection=true"))
+            {
+                connection.Open();
+            }
         }
 
         public object Invoke(string Operation, ParameterInfo[] Parameters, object[] Arguments)
