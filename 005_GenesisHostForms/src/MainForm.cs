@@ -76,15 +76,21 @@ namespace Genesis.Host.Forms
             foreach (DataRow file in moduleProvider.GetApplicationFiles(Guid.Empty).Rows)
             {
                 Assembly assembly = Assembly.LoadFrom(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, (string)file["FileName"]));
+                Dictionary<string, Type> typesByCode = new Dictionary<string, Type>();
+                foreach (Type type in assembly.GetTypes())
+                {
+                    CommandCodeAttribute code = (CommandCodeAttribute)Attribute.GetCustomAttribute(type, typeof(CommandCodeAttribute));
+                    if (code != null && typeof(ICommand).IsAssignableFrom(type))
+                    {
+                        typesByCode[code.Code] = type;
+                    }
+                }
                 foreach (DataRow command in moduleProvider.GetApplicationCommands((Guid)file["FileGuid"]).Rows)
                 {
-                    foreach (Type type in assembly.GetTypes())
+                    Type type;
+                    if (typesByCode.TryGetValue((string)command["CommandCode"], out type))
                     {
-                        CommandCodeAttribute code = (CommandCodeAttribute)Attribute.GetCustomAttribute(type, typeof(CommandCodeAttribute));
-                        if (code != null && code.Code == (string)command["CommandCode"] && typeof(ICommand).IsAssignableFrom(type))
-                        {
-                            commandTypes[(Guid)command["CommandGuid"]] = type;
-                        }
+                        commandTypes[(Guid)command["CommandGuid"]] = type;
                     }
                 }
             }
