@@ -174,7 +174,8 @@ namespace System.Data.SqlClient
 
         /// <summary>
         /// Maps the T-SQL the procedures use that SQLite reads otherwise: TOP n, DATEDIFF in minutes,
-        /// GetDate(), CAST AS UNIQUEIDENTIFIER, + between strings and [quoted]]names].
+        /// GetDate(), CAST AS UNIQUEIDENTIFIER, + between strings and [quoted]]names], which become
+        /// `quoted]names`: SQLite reads a backticked name only as a name, never as a string.
         /// </summary>
         static string map(string statement)
         {
@@ -187,7 +188,7 @@ namespace System.Data.SqlClient
             statement = Regex.Replace(statement, @"GetDate\(\)", "strftime('%Y-%m-%d %H:%M:%f', 'now')", RegexOptions.IgnoreCase);
             statement = Regex.Replace(statement, @"\bAS\s+UNIQUEIDENTIFIER\b", "AS TEXT", RegexOptions.IgnoreCase);
             statement = Regex.Replace(statement, @"\s*\+\s*(?=')|(?<=')\s*\+\s*", " || ");
-            return Regex.Replace(statement, @"\[((?:[^\]]|\]\])*)\]", name => "\"" + name.Groups[1].Value.Replace("]]", "]").Replace("\"", "\"\"") + "\"");
+            return Regex.Replace(statement, @"\[((?:[^\]]|\]\])*)\]", name => "`" + name.Groups[1].Value.Replace("]]", "]").Replace("`", "``") + "`");
         }
     }
 }

@@ -130,6 +130,12 @@ namespace Genesis.Tests
             Assert.Equal("An exception occured", SqlContext.Pipe.Messages[0]);
             Assert.StartsWith("Message: ", SqlContext.Pipe.Messages[1]);
             Assert.Equal(3, scalar("SELECT COUNT(*) FROM Security_User"));
+
+            SqlContext.Pipe.Clear();
+            StoredProcedures.SelectManyLookup("Module_Ribbon", "NoSuchColumn", "RibbonName");
+            Assert.Empty(SqlContext.Pipe.ResultSets);
+            Assert.Equal("An exception occured", SqlContext.Pipe.Messages[0]);
+            Assert.StartsWith("Message: ", SqlContext.Pipe.Messages[1]);
         }
     }
 }
