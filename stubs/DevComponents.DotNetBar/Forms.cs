@@ -95,7 +95,7 @@ namespace DevComponents.DotNetBar
 
     /// <summary>
     /// A panel under a title bar; collapsed, it shows the title bar alone, expanded it takes
-    /// ExpandedBounds.
+    /// ExpandedBounds. A click on the title bar toggles it.
     /// </summary>
     public class ExpandablePanel : PanelEx
     {
@@ -118,7 +118,11 @@ namespace DevComponents.DotNetBar
             set
             {
                 expanded = value;
-                if (expanded && !ExpandedBounds.IsEmpty)
+                if (!expanded)
+                {
+                    Height = 26;
+                }
+                else if (!ExpandedBounds.IsEmpty)
                 {
                     Bounds = ExpandedBounds;
                 }
@@ -132,6 +136,15 @@ namespace DevComponents.DotNetBar
             {
                 titleText = value;
                 Invalidate();
+            }
+        }
+
+        protected override void OnMouseClick(MouseEventArgs e)
+        {
+            base.OnMouseClick(e);
+            if (e.Y < 26)
+            {
+                Expanded = !Expanded;
             }
         }
 
