@@ -99,13 +99,14 @@ namespace DevComponents.DotNetBar
     /// </summary>
     public class ExpandablePanel : PanelEx
     {
+        const int titleHeight = 26;
         bool expanded = true;
         string titleText;
 
         public ExpandablePanel()
         {
             TitleStyle = new ElementStyle();
-            Padding = new Padding(0, 26, 0, 0);
+            Padding = new Padding(0, titleHeight, 0, 0);
         }
 
         public ElementStyle TitleStyle { get; private set; }
@@ -120,7 +121,7 @@ namespace DevComponents.DotNetBar
                 expanded = value;
                 if (!expanded)
                 {
-                    Height = 26;
+                    Height = titleHeight;
                 }
                 else if (!ExpandedBounds.IsEmpty)
                 {
@@ -142,7 +143,7 @@ namespace DevComponents.DotNetBar
         protected override void OnMouseClick(MouseEventArgs e)
         {
             base.OnMouseClick(e);
-            if (e.Y < 26)
+            if (e.Y < titleHeight)
             {
                 Expanded = !Expanded;
             }
@@ -151,7 +152,7 @@ namespace DevComponents.DotNetBar
         protected override void OnPaint(PaintEventArgs e)
         {
             base.OnPaint(e);
-            Rectangle title = new Rectangle(0, 0, Width - 1, 25);
+            Rectangle title = new Rectangle(0, 0, Width - 1, titleHeight - 1);
             e.Graphics.DrawRectangle(SystemPens.ControlDark, title);
             TextRenderer.DrawText(e.Graphics, titleText, Font, title, ForeColor);
         }
