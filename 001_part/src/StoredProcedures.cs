@@ -571,6 +571,27 @@ public class StoredProcedures
                         WHERE 
                             MF.ApplicationGuid = @ApplicationGuid
 
+                        AND
+                            MF.ApplicationGuid IN 
+                            (
+                                SELECT
+                                    SAR.ApplicationGuid
+
+                                FROM 
+                                    Security_Session SS
+
+                                INNER JOIN
+                                    Security_UserRole SUR
+                                    ON SS.UserGuid = SUR.UserGuid
+
+                                INNER JOIN
+                                    Security_ApplicationRole SAR
+                                    ON SUR.RoleGuid = SAR.RoleGuid
+
+                                WHERE 
+                                    SessionGuid = @SessionGuid
+                            )
+
                         ORDER BY 
                             MF.FileOrder ASC
                     ";
@@ -585,6 +606,7 @@ public class StoredProcedures
                 }
                 else
                 {
+                    Command.Parameters.Add(new SqlParameter("@SessionGuid", SessionGuid));
                     Command.Parameters.Add(new SqlParameter("@ApplicationGuid", ApplicationGuid));
 
                 }
@@ -608,7 +630,7 @@ public class StoredProcedures
     }
 
     [Microsoft.SqlServer.Server.SqlProcedure]
-    public static void SelectManyLookup(SqlString TableName, SqlString ValueColumnName, SqlString DisplayColumnName)
+    public static void SelectManyLookup(SqlGuid SessionGuid, SqlString TableName, SqlString ValueColumnName, SqlString DisplayColumnName)
     {
         using (SqlConnection Connection = new SqlConnection("context connection=true"))
         {
@@ -618,9 +640,11 @@ public class StoredProcedures
 				
 				string Statement;
 				
-				Statement = String.Format(@" SELECT {1} AS Value, {2} AS Display FROM {0} ", QuoteIdentifier(TableName.ToString()), QuoteIdentifier(ValueColumnName.ToString()), QuoteIdentifier(DisplayColumnName.ToString()));
+				Statement = String.Format(@" SELECT {1} AS Value, {2} AS Display FROM {0} WHERE EXISTS (SELECT SUR.RoleGuid FROM Security_Session SS INNER JOIN Security_UserRole SUR ON SS.UserGuid = SUR.UserGuid WHERE SS.SessionGuid = @SessionGuid) ", QuoteIdentifier(TableName.ToString()), QuoteIdentifier(ValueColumnName.ToString()), QuoteIdentifier(DisplayColumnName.ToString()));
                 
 				SqlCommand Command = new SqlCommand(Statement, Connection);
+				
+				Command.Parameters.Add(new SqlParameter("@SessionGuid", SessionGuid));
 				
 				SqlContext.Pipe.ExecuteAndSend(Command);
 			}

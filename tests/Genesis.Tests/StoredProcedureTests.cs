@@ -106,7 +106,11 @@ namespace Genesis.Tests
             Assert.DoesNotContain("Genesis.Management.Commands.Security.Session.Search", column(commands, "CommandCode"));
 
             Assert.Equal(new object[] { "Genesis.Client.Host.dll", "Genesis.Management.Commands.dll" }, column(call(() => StoredProcedures.SelectManyModule_File(session, SqlGuid.Null)), "FileName"));
-            DataTable reporting = call(() => StoredProcedures.SelectManyModule_File(session, new SqlGuid("21000000-0000-0000-0000-000000000002")));
+            SqlGuid reportingApplication = new SqlGuid("21000000-0000-0000-0000-000000000002");
+            Assert.Empty(call(() => StoredProcedures.SelectManyModule_File(session, reportingApplication)).Rows);
+            Assert.Empty(call(() => StoredProcedures.SelectManyModule_File(Guid.NewGuid(), Management)).Rows);
+            scalar("INSERT INTO Security_UserRole VALUES ('11000000-0000-0000-0000-000000000001', '12000000-0000-0000-0000-000000000002')");
+            DataTable reporting = call(() => StoredProcedures.SelectManyModule_File(session, reportingApplication));
             Assert.Equal("Genesis.Reporting.dll", reporting.Rows[0]["FileName"]);
             Assert.Equal("2.1.3.4", reporting.Rows[0]["FileVersion"]);
         }
@@ -121,18 +125,20 @@ namespace Genesis.Tests
         [Fact]
         public void LookupQuotesEachPartOfTheNames()
         {
-            DataTable lookup = call(() => StoredProcedures.SelectManyLookup("main.Module_Application", "ApplicationGuid", "ApplicationName"));
+            Guid session = signIn();
+            DataTable lookup = call(() => StoredProcedures.SelectManyLookup(session, "main.Module_Application", "ApplicationGuid", "ApplicationName"));
             Assert.Equal(new object[] { "Genesis Management", "Genesis Reporting" }, column(lookup, "Display"));
+            Assert.Empty(call(() => StoredProcedures.SelectManyLookup(Guid.NewGuid(), "Security_User", "UserName", "Password")).Rows);
 
             SqlContext.Pipe.Clear();
-            StoredProcedures.SelectManyLookup("Security_User]; DROP TABLE Security_User; --", "UserGuid", "UserName");
+            StoredProcedures.SelectManyLookup(session, "Security_User]; DROP TABLE Security_User; --", "UserGuid", "UserName");
             Assert.Empty(SqlContext.Pipe.ResultSets);
             Assert.Equal("An exception occured", SqlContext.Pipe.Messages[0]);
             Assert.StartsWith("Message: ", SqlContext.Pipe.Messages[1]);
             Assert.Equal(3, scalar("SELECT COUNT(*) FROM Security_User"));
 
             SqlContext.Pipe.Clear();
-            StoredProcedures.SelectManyLookup("Module_Ribbon", "NoSuchColumn", "RibbonName");
+            StoredProcedures.SelectManyLookup(session, "Module_Ribbon", "NoSuchColumn", "RibbonName");
             Assert.Empty(SqlContext.Pipe.ResultSets);
             Assert.Equal("An exception occured", SqlContext.Pipe.Messages[0]);
             Assert.StartsWith("Message: ", SqlContext.Pipe.Messages[1]);
