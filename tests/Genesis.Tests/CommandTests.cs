@@ -113,6 +113,19 @@ namespace Genesis.Tests
             Assert.Null(dialog.Get("URL"));
         }
 
+        class PageForm : ExceptionForm
+        {
+            public string Page(Exception exception) { return getHtmlForException(exception); }
+        }
+
+        [Fact]
+        public void ExceptionPageShowsMarkupInAMessageAsText()
+        {
+            string page = new PageForm().Page(new Exception("<b>no such user</b>", new Exception("a & b")));
+            Assert.Contains("&lt;b&gt;no such user&lt;/b&gt;", page);
+            Assert.Contains("a &amp; b", page);
+        }
+
         [Fact]
         public void HandleExceptionShowsWhyTheExceptionServerWasNotReached()
         {

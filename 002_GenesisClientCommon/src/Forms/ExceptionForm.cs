@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Net;
 using System.Text;
 using System.Windows.Forms;
 using Genesis.Client.Common;
@@ -59,10 +60,10 @@ namespace Genesis.Client.Common.Forms
 
             strPageSource.Append("<div>");
             strPageSource.Append("<table style=\"font-size: smaller;\" width=\"100%\" cellpadding=\"0\" cellspacing=\"0\" border=\"0\">");
-            strPageSource.AppendFormat("<tr valing=\"top\" style=\"font-weight: bolder; font-size: normal;\"><td>{0}</td></tr><tr><td style=\"font-size: normal; color: seagreen;\">{1}</td></tr>", "Message", innerException.Message);
-            strPageSource.AppendFormat("<tr valing=\"top\" style=\"font-weight: bolder;\"><td>{0}</td></tr><tr><td style=\"color: gray;\">{1}</td></tr>", "Source", innerException.Source);
-            strPageSource.AppendFormat("<tr valing=\"top\" style=\"font-weight: bolder;\"><td>{0}</td></tr><tr><td style=\"color: gray;\">{1}</td></tr>", "Stack Trace", innerException.StackTrace);
-            strPageSource.AppendFormat("<tr valing=\"top\" style=\"font-weight: bolder;\"><td>{0}</td></tr><tr><td style=\"color: gray;\">{1}</td></tr>", "Target Site", innerException.TargetSite);
+            strPageSource.AppendFormat("<tr valing=\"top\" style=\"font-weight: bolder; font-size: normal;\"><td>{0}</td></tr><tr><td style=\"font-size: normal; color: seagreen;\">{1}</td></tr>", "Message", WebUtility.HtmlEncode(innerException.Message));
+            strPageSource.AppendFormat("<tr valing=\"top\" style=\"font-weight: bolder;\"><td>{0}</td></tr><tr><td style=\"color: gray;\">{1}</td></tr>", "Source", WebUtility.HtmlEncode(innerException.Source));
+            strPageSource.AppendFormat("<tr valing=\"top\" style=\"font-weight: bolder;\"><td>{0}</td></tr><tr><td style=\"color: gray;\">{1}</td></tr>", "Stack Trace", WebUtility.HtmlEncode(innerException.StackTrace));
+            strPageSource.AppendFormat("<tr valing=\"top\" style=\"font-weight: bolder;\"><td>{0}</td></tr><tr><td style=\"color: gray;\">{1}</td></tr>", "Target Site", WebUtility.HtmlEncode(Convert.ToString(innerException.TargetSite)));
             strPageSource.Append("</table>");
             strPageSource.Append("<br/>");
             // Recursion stops at the first null InnerException, so its depth equals the chain
@@ -81,9 +82,11 @@ namespace Genesis.Client.Common.Forms
         /// </summary>
         static public void Show(Exception Exception)
         {
-            ExceptionForm form = new ExceptionForm();
-            form.Exception = Exception;
-            form.ShowDialog();
+            using (ExceptionForm form = new ExceptionForm())
+            {
+                form.Exception = Exception;
+                form.ShowDialog();
+            }
         }
 
         private void closeButton_Click(object sender, EventArgs e)
