@@ -553,16 +553,17 @@ namespace Genesis.Host.Forms
                 System.Windows.Forms.Application.DoEvents();
 
                 Genesis.Client.Common.Classes.GenesisProvider genesisProvider = new Genesis.Client.Common.Classes.GenesisProvider();
-                // The query is filtered by username only. The password is not checked until
-                // AuthorizeUser, so the list shows every application any of this user's roles can
-                // reach. DISTINCT removes duplicates when several roles grant the same
+                // The query is filtered by username and password, so the list shows every
+                // application any of this user's roles can reach only to someone who knows the
+                // password. DISTINCT removes duplicates when several roles grant the same
                 // application.
                 DataTable table = genesisProvider.ExecuteTable(
-                    "select distinct ma.applicationGuid, ma.applicationname from module_application ma inner join security_applicationrole sar on sar.applicationguid = ma.applicationguid inner join security_userrole sur on sur.roleguid = sar.roleguid inner join security_user su on su.userguid = sur.userguid where su.username = @username",
+                    "select distinct ma.applicationGuid, ma.applicationname from module_application ma inner join security_applicationrole sar on sar.applicationguid = ma.applicationguid inner join security_userrole sur on sur.roleguid = sar.roleguid inner join security_user su on su.userguid = sur.userguid where su.username = @username and su.password = @password",
                     "GenesisConnectionString",
                     Genesis.Client.Common.WebService.Genesis.CommandType.Text,
                     "ApplicationLookup",
-                    Genesis.Client.Common.Classes.DataParameterFactory.CreateParameter("@username", usernameTextBox.Text));
+                    Genesis.Client.Common.Classes.DataParameterFactory.CreateParameter("@username", usernameTextBox.Text),
+                    Genesis.Client.Common.Classes.DataParameterFactory.CreateParameter("@password", passwordTextBox.Text));
 
                 // Items must be empty before DataSource is set, because WinForms does not allow
                 // manual items and binding together.
@@ -585,7 +586,7 @@ namespace Genesis.Host.Forms
                     // other handlers know there is nothing to log in to.
                     loginButton.Enabled = false;
                     applicationComboBox.DataSource = null;
-                    applicationComboBox.WatermarkText = "No applications found for this user";
+                    applicationComboBox.WatermarkText = "No applications found for this username and password";
                     System.Windows.Forms.Application.DoEvents();
                 }
 
@@ -698,8 +699,10 @@ namespace Genesis.Host.Forms
 
         private void optionsButton_Click(object sender, EventArgs e)
         {
-            OptionsForm optionsForm = new OptionsForm();
-            optionsForm.ShowDialog();
+            using (OptionsForm optionsForm = new OptionsForm())
+            {
+                optionsForm.ShowDialog();
+            }
         }
 
         #endregion Properties

@@ -90,16 +90,21 @@ namespace Genesis.Tests
         public void FourthWrongPasswordCancelsTheLogin()
         {
             DataSet globalDataSet = new DataSet();
+            int applications = -1;
             int messages;
             Assert.False(authenticate(globalDataSet, login =>
             {
+                // A wrong password shows none of the user's applications.
                 enterCredentials(login, "Administrator", "wrong");
+                applications = find<ComboBox>(login, "applicationComboBox").Items.Count;
+                enterCredentials(login, "Administrator", "Genesis");
                 for (int i = 0; i < 4; i++)
                 {
                     find<TextBox>(login, "passwordTextBox").Text = "wrong";
                     find<Button>(login, "loginButton").PerformClick();
                 }
             }, out messages));
+            Assert.Equal(0, applications);
             Assert.Equal(4, messages);
             Assert.Empty(globalDataSet.Tables["Active_Application"].Rows);
         }
