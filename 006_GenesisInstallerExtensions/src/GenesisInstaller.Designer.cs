@@ -410,9 +410,9 @@ namespace Genesis.Installer.Extensions
                     hostConfigWriter = System.IO.File.Create(installPath + @"\Host\Genesis.Host.exe.config");
 
                     hostConfigWriter.Write(
-                                                System.Text.Encoding.Default.GetBytes(hostConfig),
+                                                System.Text.Encoding.UTF8.GetBytes(hostConfig),
                                                 0,
-                                                (int) System.Text.Encoding.Default.GetByteCount(hostConfig));
+                                                (int) System.Text.Encoding.UTF8.GetByteCount(hostConfig));
 
                     //--- Close app.config
                     AddDebugEntry(@"Closing Writer");
@@ -466,9 +466,9 @@ namespace Genesis.Installer.Extensions
                     webFileHostConfigWriter = System.IO.File.Create(installPath + @"\Web\FileHost\web.config");
 
                     webFileHostConfigWriter.Write(
-                                                    System.Text.Encoding.Default.GetBytes(webFileHostConfig),
+                                                    System.Text.Encoding.UTF8.GetBytes(webFileHostConfig),
                                                     0,
-                                                    (int) System.Text.Encoding.Default.GetByteCount(webFileHostConfig));
+                                                    (int) System.Text.Encoding.UTF8.GetByteCount(webFileHostConfig));
 
                     //--- Close web.config
                     AddDebugEntry(@"Closing Writer");
@@ -511,7 +511,7 @@ namespace Genesis.Installer.Extensions
                     //--- And physical path to Documents
                     webServicesGenesisConfig = webServicesGenesisConfig.Replace(
                                                                                     @"C:\Development\VTFS01\Genesis\Code Project\Web\Genesis.FileHost\Documents\",
-                                                                                    installPath + @"\Web\Genesis.FileHost\Documents\");
+                                                                                    installPath + @"\Web\FileHost\Documents\");
 
                     //--- Save web.config
                     AddDebugEntry(@"Writing web.config");
@@ -519,9 +519,9 @@ namespace Genesis.Installer.Extensions
                     webServicesGenesisConfigWriter = System.IO.File.Create(installPath + @"\Web Services\Genesis\web.config");
 
                     webServicesGenesisConfigWriter.Write(
-                                                            System.Text.Encoding.Default.GetBytes(webServicesGenesisConfig),
+                                                            System.Text.Encoding.UTF8.GetBytes(webServicesGenesisConfig),
                                                             0,
-                                                            (int) System.Text.Encoding.Default.GetByteCount(webServicesGenesisConfig));
+                                                            (int) System.Text.Encoding.UTF8.GetByteCount(webServicesGenesisConfig));
 
                     //--- Close web.config
                     AddDebugEntry(@"Closing Writer");
@@ -572,9 +572,9 @@ namespace Genesis.Installer.Extensions
                     webGenesisConfigWriter = System.IO.File.Create(installPath + @"\Web\Genesis\web.config");
 
                     webGenesisConfigWriter.Write(
-                                                    System.Text.Encoding.Default.GetBytes(webGenesisConfig),
+                                                    System.Text.Encoding.UTF8.GetBytes(webGenesisConfig),
                                                     0,
-                                                    (int) System.Text.Encoding.Default.GetByteCount(webGenesisConfig));
+                                                    (int) System.Text.Encoding.UTF8.GetByteCount(webGenesisConfig));
 
                     //--- Close web.config
                     AddDebugEntry(@"Closing Writer");
@@ -608,9 +608,9 @@ namespace Genesis.Installer.Extensions
                     webManagementConfigWriter = System.IO.File.Create(installPath + @"\Web\Management\web.config");
 
                     webManagementConfigWriter.Write(
-                                                    System.Text.Encoding.Default.GetBytes(webManagementConfig),
+                                                    System.Text.Encoding.UTF8.GetBytes(webManagementConfig),
                                                     0,
-                                                    (int) System.Text.Encoding.Default.GetByteCount(webManagementConfig));
+                                                    (int) System.Text.Encoding.UTF8.GetByteCount(webManagementConfig));
 
                     //--- Close web.config
                     AddDebugEntry(@"Closing Writer");
@@ -651,9 +651,9 @@ namespace Genesis.Installer.Extensions
                         scriptWriter = System.IO.File.Create(installPath + @"\Database\assemblies.sql");
 
                         scriptWriter.Write(
-                                            System.Text.Encoding.Default.GetBytes(script),
+                                            System.Text.Encoding.UTF8.GetBytes(script),
                                             0,
-                                            (int) System.Text.Encoding.Default.GetByteCount(script));
+                                            (int) System.Text.Encoding.UTF8.GetByteCount(script));
 
                         //--- Close assemblies.sql
                         AddDebugEntry(@"Closing Writer");
@@ -684,7 +684,11 @@ namespace Genesis.Installer.Extensions
                                                 installPath + @"\Database\database.sql",
                                                 databaseConnection);
                         }
-                        catch {}
+                        catch
+                        {
+                            databaseConnection.Close();
+                            throw;
+                        }
 
                         //--- Close database
                         databaseConnection.Close();
@@ -710,7 +714,11 @@ namespace Genesis.Installer.Extensions
                                                 installPath + @"\Database\tables.sql",
                                                 databaseConnection);
                         }
-                        catch {}
+                        catch
+                        {
+                            databaseConnection.Close();
+                            throw;
+                        }
 
                         try
                         {
@@ -719,7 +727,11 @@ namespace Genesis.Installer.Extensions
                                                 installPath + @"\Database\assemblies.sql",
                                                 databaseConnection);
                         }
-                        catch {}
+                        catch
+                        {
+                            databaseConnection.Close();
+                            throw;
+                        }
 
                         try
                         {
@@ -728,7 +740,11 @@ namespace Genesis.Installer.Extensions
                                                 installPath + @"\Database\storedprocedures.sql",
                                                 databaseConnection);
                         }
-                        catch {}
+                        catch
+                        {
+                            databaseConnection.Close();
+                            throw;
+                        }
 
                         try
                         {
@@ -737,7 +753,11 @@ namespace Genesis.Installer.Extensions
                                                 installPath + @"\Database\data.sql",
                                                 databaseConnection);
                         }
-                        catch {}
+                        catch
+                        {
+                            databaseConnection.Close();
+                            throw;
+                        }
 
                         //--- Close database
                         databaseConnection.Close();
@@ -1082,49 +1102,55 @@ namespace Genesis.Installer.Extensions
             commandTextAsSB = new System.Text.StringBuilder();
 
 
-            while (file.Peek() != -1)
+            try
             {
-                //--- Get a line
-                string text;
-                text = file.ReadLine();
-
-                if (text != @"GO")
+                while (file.Peek() != -1)
                 {
-                    commandTextAsSB.AppendLine(text);
-                }
+                    //--- Get a line
+                    string text;
+                    text = file.ReadLine();
 
-                //--- Check for GO command
-                if (text == @"GO")
-                {
-                    //--- We can execute the command
+                    if (text.Trim().ToUpperInvariant() != @"GO")
+                    {
+                        commandTextAsSB.AppendLine(text);
+                    }
 
-                    AddDebugEntry(
-                                    @"{0}:		{1}",
-                                    @"CommandText",
-                                    commandTextAsSB.ToString());
+                    //--- Check for GO command, or for the last batch at the end of the file
+                    if (text.Trim().ToUpperInvariant() == @"GO" ||
+                        (file.Peek() == -1 && commandTextAsSB.ToString().Trim().Length > 0))
+                    {
+                        //--- We can execute the command
 
-                    AddDebugEntry(@"Creating SQL Database command");
-                    System.Data.SqlClient.SqlCommand sqlCommand;
-                    sqlCommand = new System.Data.SqlClient.SqlCommand(commandTextAsSB.ToString(), connection);
+                        AddDebugEntry(
+                                        @"{0}:		{1}",
+                                        @"CommandText",
+                                        commandTextAsSB.ToString());
 
-                    //--- Execute the command
-                    AddLogEntry(
-                                    @"{0}{1}{2}:	{3}",
-                                    @"Executing SQL Database command",
-                                    System.Environment.NewLine,
-                                    @"from",
-                                    new System.IO.FileInfo(filePath).Name);
-                    sqlCommand.ExecuteNonQuery();
+                        AddDebugEntry(@"Creating SQL Database command");
+                        System.Data.SqlClient.SqlCommand sqlCommand;
+                        sqlCommand = new System.Data.SqlClient.SqlCommand(commandTextAsSB.ToString(), connection);
+
+                        //--- Execute the command
+                        AddLogEntry(
+                                        @"{0}{1}{2}:	{3}",
+                                        @"Executing SQL Database command",
+                                        System.Environment.NewLine,
+                                        @"from",
+                                        new System.IO.FileInfo(filePath).Name);
+                        sqlCommand.ExecuteNonQuery();
 
 
-                    //--- Reset the StringBuilder
-                    AddDebugEntry(@"Creating String Builder");
-                    commandTextAsSB = new System.Text.StringBuilder();
+                        //--- Reset the StringBuilder
+                        AddDebugEntry(@"Creating String Builder");
+                        commandTextAsSB = new System.Text.StringBuilder();
+                    }
                 }
             }
-
-            AddDebugEntry(@"Closing reader");
-            file.Close();
+            finally
+            {
+                AddDebugEntry(@"Closing reader");
+                file.Close();
+            }
         }
         #endregion
 

@@ -181,7 +181,7 @@ namespace Genesis.Tests
             Assert.Equal(InstallFolder.WebConfig.Replace("http://localhost:1581/Genesis.FileHost/", "http://localhost/Genesis.FileHost/").Replace("connectionString=\"Server=VSQL01\\SQL01;Initial Catalog=ZalsaRen.Genesis.Dev;Integrated Security=SSPI;\"", sql), folder.Read("Web/FileHost/web.config"));
             string webServices = folder.Read("Web Services/Genesis/web.config");
             Assert.Contains("http://localhost/genesis.filehost/documents/", webServices);
-            Assert.Contains(folder.Path + "\\Web\\Genesis.FileHost\\Documents\\", webServices);
+            Assert.Contains(folder.Path + "\\Web\\FileHost\\Documents\\", webServices);
             Assert.Contains(sql, webServices);
             Assert.Contains("http://localhost:1581/Genesis.FileHost/", webServices);
             string web = folder.Read("Web/Genesis/web.config");
