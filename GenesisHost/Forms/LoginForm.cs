@@ -6,7 +6,6 @@ using System.Windows.Forms;
 using DevComponents.DotNetBar;
 using Genesis.Common.Interfaces;
 using Genesis.Client.Security.Classes;
-using FileNotFoundException=System.IO.FileNotFoundException;
 
 namespace Genesis.Host.Forms
 	{
@@ -431,8 +430,8 @@ namespace Genesis.Host.Forms
                         // Both values come from the selected DataRowView. So the combo box must be
                         // bound to a table that has ApplicationGuid and ApplicationName columns,
                         // as populateApplications sets up.
-                        applicationRow["ApplicationGuid"] = (Guid)((DataRowView)applicationComboBox.SelectedItem)["ApplicationGuid"];
-                        applicationRow["ApplicationName"] = (string)((DataRowView)applicationComboBox.SelectedItem)["ApplicationName"];
+                        applicationRow["ApplicationGuid"] = ((DataRowView)applicationComboBox.SelectedItem)["ApplicationGuid"];
+                        applicationRow["ApplicationName"] = ((DataRowView)applicationComboBox.SelectedItem)["ApplicationName"];
                         // UserGuid is not sent back with the session. It is read from
                         // Security_Session using the new session id, and the cast to Guid throws
                         // if no row matches. In that case the catch below clears the form and the
@@ -606,14 +605,14 @@ namespace Genesis.Host.Forms
             // This matches the watermark order: username, then password, then tab into the combo
             // box. Leaving the password with a bound list turns Login on. Every other case turns
             // it off.
-            if (((TextBox)sender) == usernameTextBox &&
-                ((ComboBox)applicationComboBox).DataSource == null)
+            if (sender == usernameTextBox &&
+                applicationComboBox.DataSource == null)
             {
                 applicationComboBox.WatermarkText = "Enter your password and press tab";
                 return;
             }
-            if (((TextBox)sender) == passwordTextBox &&
-                ((ComboBox)applicationComboBox).DataSource != null)
+            if (sender == passwordTextBox &&
+                applicationComboBox.DataSource != null)
             {
                 loginButton.Enabled = true;
                 loginButton.Focus();
