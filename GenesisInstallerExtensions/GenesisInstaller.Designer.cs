@@ -412,7 +412,7 @@ namespace Genesis.Installer.Extensions
                     hostConfigWriter.Write(
                                                 System.Text.Encoding.UTF8.GetBytes(hostConfig),
                                                 0,
-                                                (int) System.Text.Encoding.UTF8.GetByteCount(hostConfig));
+                                                System.Text.Encoding.UTF8.GetByteCount(hostConfig));
 
                     //--- Close app.config
                     AddDebugEntry(@"Closing Writer");
@@ -468,7 +468,7 @@ namespace Genesis.Installer.Extensions
                     webFileHostConfigWriter.Write(
                                                     System.Text.Encoding.UTF8.GetBytes(webFileHostConfig),
                                                     0,
-                                                    (int) System.Text.Encoding.UTF8.GetByteCount(webFileHostConfig));
+                                                    System.Text.Encoding.UTF8.GetByteCount(webFileHostConfig));
 
                     //--- Close web.config
                     AddDebugEntry(@"Closing Writer");
@@ -521,7 +521,7 @@ namespace Genesis.Installer.Extensions
                     webServicesGenesisConfigWriter.Write(
                                                             System.Text.Encoding.UTF8.GetBytes(webServicesGenesisConfig),
                                                             0,
-                                                            (int) System.Text.Encoding.UTF8.GetByteCount(webServicesGenesisConfig));
+                                                            System.Text.Encoding.UTF8.GetByteCount(webServicesGenesisConfig));
 
                     //--- Close web.config
                     AddDebugEntry(@"Closing Writer");
@@ -574,7 +574,7 @@ namespace Genesis.Installer.Extensions
                     webGenesisConfigWriter.Write(
                                                     System.Text.Encoding.UTF8.GetBytes(webGenesisConfig),
                                                     0,
-                                                    (int) System.Text.Encoding.UTF8.GetByteCount(webGenesisConfig));
+                                                    System.Text.Encoding.UTF8.GetByteCount(webGenesisConfig));
 
                     //--- Close web.config
                     AddDebugEntry(@"Closing Writer");
@@ -610,7 +610,7 @@ namespace Genesis.Installer.Extensions
                     webManagementConfigWriter.Write(
                                                     System.Text.Encoding.UTF8.GetBytes(webManagementConfig),
                                                     0,
-                                                    (int) System.Text.Encoding.UTF8.GetByteCount(webManagementConfig));
+                                                    System.Text.Encoding.UTF8.GetByteCount(webManagementConfig));
 
                     //--- Close web.config
                     AddDebugEntry(@"Closing Writer");
@@ -653,7 +653,7 @@ namespace Genesis.Installer.Extensions
                         scriptWriter.Write(
                                             System.Text.Encoding.UTF8.GetBytes(script),
                                             0,
-                                            (int) System.Text.Encoding.UTF8.GetByteCount(script));
+                                            System.Text.Encoding.UTF8.GetByteCount(script));
 
                         //--- Close assemblies.sql
                         AddDebugEntry(@"Closing Writer");
