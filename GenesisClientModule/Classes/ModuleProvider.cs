@@ -207,16 +207,16 @@ namespace Genesis.Client.Module.Classes
             // The 0 default is returned only if the service call is skipped. In practice the
             // returned value is the new ApplicationId from the service, and any failure arrives as
             // an exception, not as 0.
-            Int32 success = 0;
+            Int32 applicationId = 0;
             try
             {
-                success = moduleWebService.ApplicationInsert(ApplicationGuid, ApplicationName, ApplicationDescription, Order, Visible);
+                applicationId = moduleWebService.ApplicationInsert(ApplicationGuid, ApplicationName, ApplicationDescription, Order, Visible);
             }
             catch
             {
                 throw;
             }
-            return success;
+            return applicationId;
         }
         #endregion
 
@@ -308,16 +308,16 @@ namespace Genesis.Client.Module.Classes
         {
             // This returns the new FileId from the service. The 0 initial value is never returned
             // on failure, because exceptions propagate.
-            Int32 success = 0;
+            Int32 fileId = 0;
             try
             {
-                success = moduleWebService.FileInsert(FileGuid, ApplicationGuid, FileName, FileDescription, FilePath, FileUrl, FileTypeId, VersionMajor, VersionMinor, VersionBuild, VersionRevision, Order);
+                fileId = moduleWebService.FileInsert(FileGuid, ApplicationGuid, FileName, FileDescription, FilePath, FileUrl, FileTypeId, VersionMajor, VersionMinor, VersionBuild, VersionRevision, Order);
             }
             catch
             {
                 throw;
             }
-            return success;
+            return fileId;
         }
         #endregion
 
@@ -406,16 +406,16 @@ namespace Genesis.Client.Module.Classes
         public Int32 CommandInsert(Guid CommandGuid, Guid FileGuid, String CommandName, String CommandDescription, String CommandCode, String CommandType)
         {
             // This returns the new CommandId reported by the service.
-            Int32 success = 0;
+            Int32 commandId = 0;
             try
             {
-                success = moduleWebService.CommandInsert(CommandGuid, FileGuid, CommandName, CommandDescription, CommandCode, CommandType);
+                commandId = moduleWebService.CommandInsert(CommandGuid, FileGuid, CommandName, CommandDescription, CommandCode, CommandType);
             }
             catch
             {
                 throw;
             }
-            return success;
+            return commandId;
         }
         #endregion
 
@@ -485,16 +485,16 @@ namespace Genesis.Client.Module.Classes
         public Int32 RibbonInsert(Guid RibbonGuid, Guid ApplicationGuid, String RibbonName, Int32 Order)
         {
             // This returns the new RibbonId reported by the service.
-            Int32 success = 0;
+            Int32 ribbonId = 0;
             try
             {
-                success = moduleWebService.RibbonInsert(RibbonGuid, ApplicationGuid, RibbonName, Order);
+                ribbonId = moduleWebService.RibbonInsert(RibbonGuid, ApplicationGuid, RibbonName, Order);
             }
             catch
             {
                 throw;
             }
-            return success;
+            return ribbonId;
         }
         #endregion
 
@@ -562,16 +562,16 @@ namespace Genesis.Client.Module.Classes
         public Int32 RibbonBarInsert(Guid RibbonBarGuid, Guid RibbonGuid, String RibbonBarName, Int32 Order)
         {
             // This returns the new RibbonBarId reported by the service.
-            Int32 success = 0;
+            Int32 ribbonBarId = 0;
             try
             {
-                success = moduleWebService.RibbonBarInsert(RibbonBarGuid, RibbonGuid, RibbonBarName, Order);
+                ribbonBarId = moduleWebService.RibbonBarInsert(RibbonBarGuid, RibbonGuid, RibbonBarName, Order);
             }
             catch
             {
                 throw;
             }
-            return success;
+            return ribbonBarId;
         }
         #endregion
 
@@ -660,16 +660,16 @@ namespace Genesis.Client.Module.Classes
         {
             // This returns the new BarItemId reported by the service. ParentBarItemGuid places the
             // item under a parent item, and CommandGuid links it to a command.
-            Int32 success = 0;
+            Int32 barItemId = 0;
             try
             {
-                success = moduleWebService.BarItemInsert(BarItemGuid, RibbonBarGuid, ParentBarItemGuid, CommandGuid, BarItemName, BarItemImage, BarItemImageSize, BarItemTypeId, Order);
+                barItemId = moduleWebService.BarItemInsert(BarItemGuid, RibbonBarGuid, ParentBarItemGuid, CommandGuid, BarItemName, BarItemImage, BarItemImageSize, BarItemTypeId, Order);
             }
             catch
             {
                 throw;
             }
-            return success;
+            return barItemId;
         }
         #endregion
     }
