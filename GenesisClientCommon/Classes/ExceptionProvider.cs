@@ -33,8 +33,7 @@ namespace Genesis.Client.Common.Classes
             }
             catch
             {
-                Exception innerException = new Exception("Unable to connect to exception server", Exception);
-                throw innerException;
+                throw new Exception("Unable to connect to exception server", Exception);
             }
         }
 
