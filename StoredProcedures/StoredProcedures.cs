@@ -450,9 +450,7 @@ public class StoredProcedures
 
                         SessionGuid = Guid.NewGuid();
 
-                        string CommandString3 = "";
-
-                        CommandString3 = "INSERT INTO Security_Session (SessionGuid, UserGuid, ApplicationGuid) VALUES (@SessionGuid, @UserGuid, @ApplicationGuid)";
+                        string CommandString3 = "INSERT INTO Security_Session (SessionGuid, UserGuid, ApplicationGuid) VALUES (@SessionGuid, @UserGuid, @ApplicationGuid)";
 
                         SqlCommand Command3 = new SqlCommand(CommandString3, Connection);
 
