@@ -1073,10 +1073,10 @@ namespace Genesis.Installer.Extensions
 
                 //--- Show Install Log
 
-                Forms.Debug myForm;
-                myForm = new Forms.Debug();
-                myForm.richTextBox.Text = debugLog.ToString();
-                myForm.ShowDialog();
+                Forms.Debug debugForm;
+                debugForm = new Forms.Debug();
+                debugForm.richTextBox.Text = debugLog.ToString();
+                debugForm.ShowDialog();
 
                 throw;
             }
@@ -1375,10 +1375,10 @@ namespace Genesis.Installer.Extensions
                 }
 
                 //--- Show Install Log
-                Forms.Debug myForm;
-                myForm = new Forms.Debug();
-                myForm.richTextBox.Text = debugLog.ToString();
-                myForm.ShowDialog();
+                Forms.Debug debugForm;
+                debugForm = new Forms.Debug();
+                debugForm.richTextBox.Text = debugLog.ToString();
+                debugForm.ShowDialog();
 
                 throw;
             }
@@ -1607,10 +1607,10 @@ namespace Genesis.Installer.Extensions
                 }
 
                 //--- Show Install Log
-                Forms.Debug myForm;
-                myForm = new Forms.Debug();
-                myForm.richTextBox.Text = debugLog.ToString();
-                myForm.ShowDialog();
+                Forms.Debug debugForm;
+                debugForm = new Forms.Debug();
+                debugForm.richTextBox.Text = debugLog.ToString();
+                debugForm.ShowDialog();
 
                 throw;
             }
@@ -1693,10 +1693,10 @@ namespace Genesis.Installer.Extensions
                 }
 
                 //--- Show Install Log
-                Forms.Debug myForm;
-                myForm = new Forms.Debug();
-                myForm.richTextBox.Text = debugLog.ToString();
-                myForm.ShowDialog();
+                Forms.Debug debugForm;
+                debugForm = new Forms.Debug();
+                debugForm.richTextBox.Text = debugLog.ToString();
+                debugForm.ShowDialog();
 
                 throw;
             }
